@@ -172,7 +172,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub SerialPortGryphon_DataReceived(sender As Object, e As SerialDataReceivedEventArgs)
+    Private Sub SerialPortGryphon_DataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPortGryphon.DataReceived
         Try
             If SerialPortGryphon.IsOpen = True Then
                 spDrLine &= SerialPortGryphon.ReadExisting()
@@ -207,7 +207,7 @@ Partial Public Class Form1
         MainProcess()
     End Sub
 
-    Private Sub ButtonLogOut_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonLogOut_Click(sender As Object, e As EventArgs) Handles ButtonLogOut.Click
 
         varoperator = 0
         varcodmod = 0
@@ -221,7 +221,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ButtonRFN_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonRFN_Click(sender As Object, e As EventArgs) Handles ButtonRFN.Click
         If varoperator <> 0 Then
 
             varqrcode = ""
@@ -264,7 +264,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ButtonSMD_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonSMD_Click(sender As Object, e As EventArgs) Handles ButtonSMD.Click
 
         If ListBoxMOD.SelectedIndex <> -1 Then
             varcodmod = dtmodel.Rows(ListBoxMOD.SelectedIndex).Item(0)
@@ -278,7 +278,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ButtonARF_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonARF_Click(sender As Object, e As EventArgs) Handles ButtonARF.Click
 
         varqrcode = ""
         varcodmod = 0
@@ -298,7 +298,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListBoxMOD_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ListBoxMOD_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBoxMOD.SelectedIndexChanged
         If ListBoxMOD.SelectedIndex > -1 Then
             TextBoxSelMod.Text = "Selezionato: " & dtmodel.Rows(ListBoxMOD.SelectedIndex).Item(2)
         Else
@@ -306,7 +306,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TimerStShift_Tick(sender As Object, e As EventArgs)
+    Private Sub TimerStShift_Tick(sender As Object, e As EventArgs) Handles TimerStShift.Tick
 
         ' Operators are logged out at 06:00, 14:00 and 22:00. The 35-second window lets the tick
         ' land at least once when the timer interval is shorter than that.
@@ -346,7 +346,7 @@ Partial Public Class Form1
     ''' KeyDown runs before the pressed key reaches the text, so MainProcess sees the text as it was
     ''' before this key.
     ''' </summary>
-    Private Sub TextBoxDataEnty_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBoxDataEnty_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBoxDataEnty.KeyDown
         MainProcess()
     End Sub
 

@@ -492,83 +492,83 @@ Partial Public Class Form1
     ''' FIX buttons set codes 1–20 and SCRAP buttons set 21–29. UpdateGraph treats a code above 20
     ''' as scrapped, so the two ranges must stay split at 20.
     ''' </summary>
-    Private Sub ButtonFIX1_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX1_Click(sender As Object, e As EventArgs) Handles ButtonFIX1.Click
         varcodadj = 1
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX2_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX2_Click(sender As Object, e As EventArgs) Handles ButtonFIX2.Click
         varcodadj = 2
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX3_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX3_Click(sender As Object, e As EventArgs) Handles ButtonFIX3.Click
         varcodadj = 3
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX4_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX4_Click(sender As Object, e As EventArgs) Handles ButtonFIX4.Click
         varcodadj = 4
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX5_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX5_Click(sender As Object, e As EventArgs) Handles ButtonFIX5.Click
         varcodadj = 5
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX6_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX6_Click(sender As Object, e As EventArgs) Handles ButtonFIX6.Click
         varcodadj = 6
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX7_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX7_Click(sender As Object, e As EventArgs) Handles ButtonFIX7.Click
         varcodadj = 7
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX8_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX8_Click(sender As Object, e As EventArgs) Handles ButtonFIX8.Click
         varcodadj = 8
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX9_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX9_Click(sender As Object, e As EventArgs) Handles ButtonFIX9.Click
         varcodadj = 9
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX10_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX10_Click(sender As Object, e As EventArgs) Handles ButtonFIX10.Click
         varcodadj = 10
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX11_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX11_Click(sender As Object, e As EventArgs) Handles ButtonFIX11.Click
         varcodadj = 11
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX12_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX12_Click(sender As Object, e As EventArgs) Handles ButtonFIX12.Click
         varcodadj = 12
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX13_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX13_Click(sender As Object, e As EventArgs) Handles ButtonFIX13.Click
         varcodadj = 13
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX14_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX14_Click(sender As Object, e As EventArgs) Handles ButtonFIX14.Click
         varcodadj = 14
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX15_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX15_Click(sender As Object, e As EventArgs) Handles ButtonFIX15.Click
         varcodadj = 15
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX16_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX16_Click(sender As Object, e As EventArgs) Handles ButtonFIX16.Click
         varcodadj = 16
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX17_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX17_Click(sender As Object, e As EventArgs) Handles ButtonFIX17.Click
         varcodadj = 17
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX18_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX18_Click(sender As Object, e As EventArgs) Handles ButtonFIX18.Click
         varcodadj = 18
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX19_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX19_Click(sender As Object, e As EventArgs) Handles ButtonFIX19.Click
         varcodadj = 19
         InsertAdj()
     End Sub
-    Private Sub ButtonFIX20_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonFIX20_Click(sender As Object, e As EventArgs) Handles ButtonFIX20.Click
         varcodadj = 20
         InsertAdj()
     End Sub

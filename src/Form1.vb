@@ -121,10 +121,11 @@ Partial Public Class Form1
     ''' <summary>
     ''' Only a Yes answer ends the application; No and Cancel both leave the station running.
     ''' </summary>
-    Private Sub ChiudiToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ChiudiToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChiudiToolStripMenuItem.Click
 
         Dim result As MsgBoxResult = MsgBox("Sei Sicuro Di Volere Chiudere L'Applicazione?", MsgBoxStyle.YesNoCancel, "Chiusura Applicazione")
         If result = vbYes Then
+            RemoveHandler Closing, AddressOf form1_Closing
             Application.Exit()
         End If
     End Sub
