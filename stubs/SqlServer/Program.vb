@@ -137,7 +137,8 @@ Module Program
                             w.Write(CUShort(n))
                             For i = 0 To n - 1
                                 w.Write(0)
-                                w.Write(CUShort(1))
+                                ' Nullable, updatability unknown: as SQL Server describes a plain SELECT, so loaded columns stay writable.
+                                w.Write(CUShort(9))
                                 Select Case Type.GetTypeCode(r.GetFieldType(i))
                                     Case TypeCode.Int64 : k(i) = 8
                                     Case TypeCode.Boolean To TypeCode.Int32 : k(i) = 4
