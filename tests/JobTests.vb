@@ -6,6 +6,8 @@ Public Class JobTests
 
     <Test>
     Public Sub Start_WritesTheCodeTableAndListsTheModels()
+        ' The one box at start is the serial scanner's, which cannot open here.
+        Assert.That(Messages, Has.Count.EqualTo(1).And.All.StartsWith("Errore: "))
         Dim codes = StandIn.Query("SELECT Id, Description FROM SLS_OBJECTIFICATION_SCRAP_CODE WHERE ID_Machine = 'RS12REWORKFIX' ORDER BY Id")
         Assert.That(codes.Rows.Count, [Is].EqualTo(40))
         Assert.That(codes.Select("Id = '3'")(0)("Description"), [Is].EqualTo(" " & ConfigurationManager.AppSettings("FIX3")))
@@ -79,15 +81,15 @@ Public Class JobTests
     Public Sub FixVerdict_WritesTheRowAndCountsItPerModelInTheShiftChart()
         StandIn.Query("DELETE FROM SLS_OBJECTIFICATION WHERE ID_Machine = 'RS12REWORKFIX'")
         StandIn.Record("2000000003", "RS1COREASSY1", 1, Now.AddHours(-1), "")
-        StandIn.Record("2000000004", "RS12REWORKFIX", 1, Now, "3")
-        StandIn.Record("2000000005", "RS12REWORKFIX", 1, Now, "22")
+        StandIn.Record("2000000004", "RS12REWORKFIX", 1, Now, "22")
+        StandIn.Record("2000000005", "RS12REWORKFIX", 1, Now, "3")
         StandIn.Record("2000000006", "RS12REWORKFIX", 2, Now, "25")
         Scan("OPR'1#")
         Scan("2000000003")
         Click("ButtonFIX7")
         Dim row = Verdicts("2000000003").Rows(0)
         Assert.That({row("Cod_Mod"), row("Scrap_Code"), row("Value_1")}, [Is].EqualTo({1, "7", "Operatore 1"}))
-        ' Codes up to 20 are repaired, above 20 scrapped: model 1 has 3, 22 and 7, model 2 has 25.
+        ' Codes up to 20 are repaired, above 20 scrapped: model 1 has 22, 3 and 7, model 2 has 25.
         Assert.That(Bars("OK"), [Is].EqualTo("Evaporatore 450=2 Evaporatore 600=0"))
         Assert.That(Bars("KO"), [Is].EqualTo("Evaporatore 450=1 Evaporatore 600=1"))
         StringAssert.EndsWith("Totale Riparati: 2     Totale Scartati: 2", Text("TextBoxCAdj"))
