@@ -60,7 +60,7 @@ Public Class JobTests
 
     <Test>
     Public Sub PartWithoutLabel_GetsTheNextFCode_ThenAModelOrIsCancelled()
-        Dim last = CInt(ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("RFNCOUNT").Value.Substring(1))
+        Dim last = CInt(SavedRfnCount().Substring(1))
         Scan("OPR'1#")
         Click("ButtonRFN")
         Assert.That(Text("TextBoxQR"), [Is].EqualTo("F" & (last + 1).ToString("000000000")))
@@ -108,7 +108,7 @@ Public Class JobTests
         Click("ButtonSCRAP3")
         Dim row = Verdicts(code).Rows(0)
         Assert.That({row("Cod_Mod"), row("Scrap_Code"), row("Value_1")}, [Is].EqualTo({1, "23", "Operatore 2"}))
-        Assert.That(ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("RFNCOUNT").Value, [Is].EqualTo(code))
+        Assert.That(SavedRfnCount(), [Is].EqualTo(code))
     End Sub
 
     <Test>

@@ -101,8 +101,18 @@ Public MustInherit Class StationTest
     Protected Sub Scan(code As String)
         Dim box = Part(Of TextBox)("TextBoxDataEnty")
         box.Text = code
-        Run(Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)}))
+        Run(Sub() Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
     End Sub
+
+    ''' <summary>Raises an event of a control or component through its protected On... method.</summary>
+    Protected Shared Sub Raise(target As Object, method As String, e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>The last F-code as saved in the settings file, which a restart reads.</summary>
+    Protected Shared Function SavedRfnCount() As String
+        Return ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("RFNCOUNT").Value
+    End Function
 
     Protected Sub Click(name As String)
         Run(AddressOf Part(Of Button)(name).PerformClick)
