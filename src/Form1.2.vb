@@ -198,9 +198,10 @@ Partial Public Class Form1
     Private Sub DoProcess()
         TextBoxDataEnty.Text = ""
         ' A buffer of 10 or more characters is cut to 10, which drops the CR or LF after a
-        ' 10-digit code: "1234567890" plus CR gives "1234567890". A shorter buffer is cut to 8.
+        ' 10-digit code: "1234567890" plus CR gives "1234567890". A shorter buffer loses its CR or
+        ' LF and is cut to 8, so a badge such as "OPR'1#" still ends with "#".
         If Len(spBuffer) < 10 Then
-            TextBoxDataEnty.Text = Strings.Left(spBuffer, 8)
+            TextBoxDataEnty.Text = Strings.Left(spBuffer.TrimEnd(ControlChars.Cr, ControlChars.Lf), 8)
         Else
             TextBoxDataEnty.Text = Strings.Left(spBuffer, 10)
         End If

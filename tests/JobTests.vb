@@ -21,6 +21,8 @@ Public Class JobTests
         Scan("OPR'2#")
         Assert.That(Text("TextBoxOpr"), [Is].EqualTo("Operatore 2"))
         Assert.That(Text("TextBoxDataEnty"), [Is].Empty)
+        ScanWithGryphon("OPR'3#" & vbCr)
+        Assert.That(Text("TextBoxOpr"), [Is].EqualTo("Operatore 3"))
         Scan("OPR'99#")
         Assert.That(Text("TextBoxOpr"), [Is].EqualTo("Operatore Non Riconosciuto"))
         Scan("1111111111")

@@ -104,6 +104,12 @@ Public MustInherit Class StationTest
         Run(Sub() Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
     End Sub
 
+    ''' <summary>Hands a line to the station as the serial scanner's reader does, terminator included.</summary>
+    Protected Sub ScanWithGryphon(line As String)
+        GetType(ReworkFix.Form1).GetField("spBuffer", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Station, line)
+        Run(Sub() GetType(ReworkFix.Form1).GetMethod("DoProcess", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Station, Nothing))
+    End Sub
+
     ''' <summary>Raises an event of a control or component through its protected On... method.</summary>
     Protected Shared Sub Raise(target As Object, method As String, e As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
