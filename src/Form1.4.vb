@@ -209,8 +209,8 @@ Partial Public Class Form1
                                           " VALUES (@QRCode, 'RS12REWORKFIX', @CodMod, @DateTime, 0, @ScrapCode, @Value1, '', '', '', '', 0)", ConnDB)
                 CmdDB.Parameters.AddWithValue("@QRCode", CStr(varqrcode))
                 CmdDB.Parameters.AddWithValue("@CodMod", varcodmod)
-                ' Sent as text in the current culture's date format.
-                CmdDB.Parameters.AddWithValue("@DateTime", CStr(Now))
+                ' Sent as a date, so the server never reads it in another culture's day and month order.
+                CmdDB.Parameters.AddWithValue("@DateTime", Now)
                 ' The full code from 1 to 40 is stored, not the 1 to 20 key number, so repairs and
                 ' scraps stay distinct in this column.
                 CmdDB.Parameters.AddWithValue("@ScrapCode", CStr(varcodadj))

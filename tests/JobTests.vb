@@ -79,7 +79,7 @@ Public Class JobTests
         Assert.That(Part(Of GroupBox)("GroupBoxMOD").Visible, [Is].False)
     End Sub
 
-    <Test>
+    <Test, SetCulture("it-IT")>
     Public Sub FixVerdict_WritesTheRowAndCountsItPerModelInTheShiftChart()
         StandIn.Query("DELETE FROM SLS_OBJECTIFICATION WHERE ID_Machine = 'RS12REWORKFIX'")
         StandIn.Record("2000000003", "RS1COREASSY1", 1, Now.AddHours(-1), "")

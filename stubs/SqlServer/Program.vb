@@ -120,8 +120,9 @@ Module Program
                         If i = 0 Then
                             sql = v
                         ElseIf i > 1 Then
-                            Dim f = CultureInfo.CurrentCulture.DateTimeFormat
-                            If TypeOf v Is String AndAlso DateTime.TryParseExact(CStr(v), f.ShortDatePattern & " " & f.LongTimePattern, CultureInfo.CurrentCulture, DateTimeStyles.None, dt) Then v = dt
+                            ' Date text is read month first, as SQL Server reads it under its default language.
+                            Dim f = CultureInfo.InvariantCulture.DateTimeFormat
+                            If TypeOf v Is String AndAlso DateTime.TryParseExact(CStr(v), f.ShortDatePattern & " " & f.LongTimePattern, CultureInfo.InvariantCulture, DateTimeStyles.None, dt) Then v = dt
                             Dim q = cmd.CreateParameter()
                             q.ParameterName = name
                             q.Value = If(v, DBNull.Value)
