@@ -403,88 +403,92 @@ Partial Public Class Form1
             cmd.Parameters.AddWithValue("@start", ParDataStart)
             cmd.Parameters.AddWithValue("@end", ParDataEnd)
             ConnDB.Open()
-            Dim reader As SqlDataReader
-            reader = cmd.ExecuteReader()
+            Try
+                Dim reader As SqlDataReader
+                reader = cmd.ExecuteReader()
 
-            Dim oldcod As Integer
-            Dim contcod As Integer
-            Dim contfixedcod As Integer
-            Dim contscrapcod As Integer
+                Dim oldcod As Integer
+                Dim contcod As Integer
+                Dim contfixedcod As Integer
+                Dim contscrapcod As Integer
 
-            Dim iii As Integer
-            ' Read here consumes the first row to seed the first model group, so the While loop
-            ' below starts from the second row.
-            If reader.HasRows And reader.Read Then
-                oldcod = reader.GetInt32(3)
-                contcod = 1
-                ' Scrap codes 1–20 count as fixed and 21 and up as scrapped, matching the FIX and
-                ' SCRAP button numbering. CInt throws if the column is not numeric text. GetString
-                ' requires the column to be a string type.
-                If CInt(reader.GetString(6)) > 20 Then
-                    contscrapcod = 1
-                Else
-                    contfixedcod = 1
+                Dim iii As Integer
+                ' Read here consumes the first row to seed the first model group, so the While loop
+                ' below starts from the second row.
+                If reader.HasRows And reader.Read Then
+                    oldcod = reader.GetInt32(3)
+                    contcod = 1
+                    ' Scrap codes 1–20 count as fixed and 21 and up as scrapped, matching the FIX and
+                    ' SCRAP button numbering. CInt throws if the column is not numeric text. GetString
+                    ' requires the column to be a string type.
+                    If CInt(reader.GetString(6)) > 20 Then
+                        contscrapcod = 1
+                    Else
+                        contfixedcod = 1
+                    End If
+
+                    While reader.Read
+                        ' Same model as the previous row, so keep accumulating. A new model flushes
+                        ' the finished group first, then starts a new one from this row.
+                        If reader.GetInt32(3) = oldcod Then
+                            oldcod = reader.GetInt32(3)
+                            contcod += 1
+                            If CInt(reader.GetString(6)) > 20 Then
+                                contscrapcod += 1
+                            Else
+                                contfixedcod += 1
+                            End If
+                        Else
+
+                            ' Linear search for the dtmodel row whose column 0 equals the model code.
+                            ' Column 2 supplies the X-axis label. Every Cod_Mod seen in the shift must
+                            ' exist in dtmodel, otherwise the index runs past the last row and
+                            ' Rows(iii) throws.
+                            iii = 0
+                            While dtmodel.Rows(iii)(0) <> oldcod
+                                iii += 1
+                            End While
+
+                            ChartActShift.Series("OK").Points.AddXY(dtmodel.Rows(iii)(2), contfixedcod)
+                            ChartActShift.Series("KO").Points.AddXY(dtmodel.Rows(iii)(2), contscrapcod)
+
+                            ' Shift totals across all models. Example: model 5 with scrap codes 3, 22,
+                            ' 7 and model 8 with 25 give points (5: OK 2, KO 1) and (8: OK 0, KO 1),
+                            ' and totals contfixed = 2 and contscrap = 2.
+                            contscrap += contscrapcod
+                            contfixed += contfixedcod
+                            oldcod = reader.GetInt32(3)
+                            contcod = 1
+                            contscrapcod = 0
+                            contfixedcod = 0
+
+                            If CInt(reader.GetString(6)) > 20 Then
+                                contscrapcod = 1
+
+                            Else
+                                contfixedcod = 1
+                            End If
+                        End If
+                    End While
+
+                    ' The loop only flushes a group when the model changes, so the last group is
+                    ' written here.
+                    iii = 0
+                    While dtmodel.Rows(iii)(0) <> oldcod
+                        iii += 1
+                    End While
+
+                    ChartActShift.Series("OK").Points.AddXY(dtmodel.Rows(iii)(2), contfixedcod)
+                    ChartActShift.Series("KO").Points.AddXY(dtmodel.Rows(iii)(2), contscrapcod)
+
+                    contscrap += contscrapcod
+                    contfixed += contfixedcod
                 End If
 
-                While reader.Read
-                    ' Same model as the previous row, so keep accumulating. A new model flushes
-                    ' the finished group first, then starts a new one from this row.
-                    If reader.GetInt32(3) = oldcod Then
-                        oldcod = reader.GetInt32(3)
-                        contcod += 1
-                        If CInt(reader.GetString(6)) > 20 Then
-                            contscrapcod += 1
-                        Else
-                            contfixedcod += 1
-                        End If
-                    Else
-
-                        ' Linear search for the dtmodel row whose column 0 equals the model code.
-                        ' Column 2 supplies the X-axis label. Every Cod_Mod seen in the shift must
-                        ' exist in dtmodel, otherwise the index runs past the last row and
-                        ' Rows(iii) throws.
-                        iii = 0
-                        While dtmodel.Rows(iii)(0) <> oldcod
-                            iii += 1
-                        End While
-
-                        ChartActShift.Series("OK").Points.AddXY(dtmodel.Rows(iii)(2), contfixedcod)
-                        ChartActShift.Series("KO").Points.AddXY(dtmodel.Rows(iii)(2), contscrapcod)
-
-                        ' Shift totals across all models. Example: model 5 with scrap codes 3, 22,
-                        ' 7 and model 8 with 25 give points (5: OK 2, KO 1) and (8: OK 0, KO 1),
-                        ' and totals contfixed = 2 and contscrap = 2.
-                        contscrap += contscrapcod
-                        contfixed += contfixedcod
-                        oldcod = reader.GetInt32(3)
-                        contcod = 1
-                        contscrapcod = 0
-                        contfixedcod = 0
-
-                        If CInt(reader.GetString(6)) > 20 Then
-                            contscrapcod = 1
-
-                        Else
-                            contfixedcod = 1
-                        End If
-                    End If
-                End While
-
-                ' The loop only flushes a group when the model changes, so the last group is
-                ' written here.
-                iii = 0
-                While dtmodel.Rows(iii)(0) <> oldcod
-                    iii += 1
-                End While
-
-                ChartActShift.Series("OK").Points.AddXY(dtmodel.Rows(iii)(2), contfixedcod)
-                ChartActShift.Series("KO").Points.AddXY(dtmodel.Rows(iii)(2), contscrapcod)
-
-                contscrap += contscrapcod
-                contfixed += contfixedcod
-            End If
-
-            ConnDB.Close()
+            Finally
+                ' Closed even when a row's model or code throws, so the next Open still works.
+                ConnDB.Close()
+            End Try
         End Using
     End Sub
 #Region "Buttons"

@@ -14,6 +14,18 @@ Public Class JobTests
         Assert.That(codes.Select("Id = '23'")(0)("Description"), [Is].EqualTo(" " & ConfigurationManager.AppSettings("SCRAP3")))
         Assert.That(Part(Of ListBox)("ListBoxMOD").Items, [Is].EqualTo({"[1] Evaporatore 450", "[2] Evaporatore 600", "[3] Evaporatore 750"}))
         Assert.That(Text("ButtonFIX1"), [Is].EqualTo(ConfigurationManager.AppSettings("FIX1")))
+        ' A shift record of a model missing from the list stops the chart, not the later reads.
+        StandIn.Record("2000000009", "RS1COREASSY1", 2, Now, "")
+        StandIn.Record("2000000009", "RS12REWORKFIX", 99, Now, "1")
+        Try
+            Close()
+            Open()
+            Scan("OPR'1#")
+            Scan("2000000009")
+            Assert.That(Text("TextBoxMod"), [Is].EqualTo("Evaporatore 600"))
+        Finally
+            StandIn.Query("DELETE FROM SLS_OBJECTIFICATION WHERE Cod_Mod = 99")
+        End Try
     End Sub
 
     <Test>
