@@ -99,6 +99,7 @@ Partial Public Class Form1
             ConnDB.Close()
 
         Catch ex As Exception
+            ConnDB.Close()
             MessageBox.Show("Errore Aggiornamento Database Codici Riparazione e Scarto: " & ex.Message)
         End Try
 
@@ -117,6 +118,7 @@ Partial Public Class Form1
             ConnDB.Close()
 
         Catch ex As Exception
+            ConnDB.Close()
             MessageBox.Show("Errore Lettura Modelli: " & ex.Message)
         End Try
 
