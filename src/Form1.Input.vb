@@ -63,8 +63,8 @@ Partial Public Class Form1
             ' failure part-way leaves only the rows written so far.
             Dim QueryDelete As New SqlClient.SqlCommand("DELETE FROM SOLVOZO.dbo.SLS_OBJECTIFICATION_SCRAP_CODE WHERE ID_Machine = 'RS12REWORKFIX'", ConnDB)
 
-            Dim QueryInserFIX As SqlClient.SqlCommand
-            Dim QueryInserSCRAP As SqlClient.SqlCommand
+            Dim QueryInsertFIX As SqlClient.SqlCommand
+            Dim QueryInsertSCRAP As SqlClient.SqlCommand
 
             ConnDB.Open()
             QueryDelete.ExecuteNonQuery()
@@ -72,27 +72,23 @@ Partial Public Class Form1
 
             ConnDB.Open()
 
-            Dim ii As Integer = 0
-
-            ii = 1
+            Dim ii As Integer = 1
             Do
-                QueryInserFIX = New SqlCommand("INSERT INTO SOLVOZO.DBO.SLS_OBJECTIFICATION_SCRAP_CODE (Id, ID_Machine, Description) values (@Id, 'RS12REWORKFIX', @Description)", ConnDB)
-                QueryInserFIX.Parameters.AddWithValue("@Id", ii)
-                QueryInserFIX.Parameters.AddWithValue("@Description", " " & AppSettings("FIX" & ii & ""))
-                QueryInserFIX.ExecuteNonQuery()
+                QueryInsertFIX = New SqlCommand("INSERT INTO SOLVOZO.DBO.SLS_OBJECTIFICATION_SCRAP_CODE (Id, ID_Machine, Description) values (@Id, 'RS12REWORKFIX', @Description)", ConnDB)
+                QueryInsertFIX.Parameters.AddWithValue("@Id", ii)
+                QueryInsertFIX.Parameters.AddWithValue("@Description", " " & AppSettings("FIX" & ii))
+                QueryInsertFIX.ExecuteNonQuery()
                 ii += 1
             Loop While ii <= 20
 
-            ii = 0
-
             ii = 1
             Do
-                QueryInserSCRAP = New SqlCommand("INSERT INTO SOLVOZO.DBO.SLS_OBJECTIFICATION_SCRAP_CODE (Id, ID_Machine, Description) values (@Id, 'RS12REWORKFIX', @Description)", ConnDB)
+                QueryInsertSCRAP = New SqlCommand("INSERT INTO SOLVOZO.DBO.SLS_OBJECTIFICATION_SCRAP_CODE (Id, ID_Machine, Description) values (@Id, 'RS12REWORKFIX', @Description)", ConnDB)
                 ' SCRAP codes follow the 20 FIX codes: SCRAP3 is stored with Id 23, FIX3 with Id
                 ' 3.
-                QueryInserSCRAP.Parameters.AddWithValue("@Id", ii + 20)
-                QueryInserSCRAP.Parameters.AddWithValue("@Description", " " & AppSettings("SCRAP" & ii & ""))
-                QueryInserSCRAP.ExecuteNonQuery()
+                QueryInsertSCRAP.Parameters.AddWithValue("@Id", ii + 20)
+                QueryInsertSCRAP.Parameters.AddWithValue("@Description", " " & AppSettings("SCRAP" & ii))
+                QueryInsertSCRAP.ExecuteNonQuery()
                 ii += 1
             Loop While ii <= 20
 
@@ -109,9 +105,7 @@ Partial Public Class Form1
 
             ConnDB.Open()
 
-            Dim drRead As SqlDataReader
-
-            drRead = QueryRead.ExecuteReader
+            Dim drRead As SqlDataReader = QueryRead.ExecuteReader
 
             dtmodel.Load(drRead)
 
@@ -122,13 +116,10 @@ Partial Public Class Form1
             MessageBox.Show("Errore Lettura Modelli: " & ex.Message)
         End Try
 
-        Dim i As Integer = 0
-
         For Each r As DataRow In dtmodel.Rows
             ' Items are added in dtmodel row order, so a list index is also a row index. ButtonSMD
             ' and ListBoxMOD_SelectedIndexChanged rely on this.
-            ListBoxMOD.Items.Add("[" & dtmodel.Rows(i).Item(0) & "] " & dtmodel.Rows(i).Item(2))
-            i += 1
+            ListBoxMOD.Items.Add("[" & r.Item(0) & "] " & r.Item(2))
         Next
 
         UpdateGraph()
@@ -245,7 +236,7 @@ Partial Public Class Form1
 
             ' The stored RFNCOUNT skips its first character and its next nine digits give the last
             ' number. "F000000123" gives 123, so readcfg is 124.
-            readcfg = CInt(config.AppSettings.Settings("RFNCOUNT").Value.ToString.Substring(1, 9)) + 1
+            readcfg = CInt(config.AppSettings.Settings("RFNCOUNT").Value.Substring(1, 9)) + 1
 
             ' This keeps 10 minus the digit count of the prefix "F000000000", so the code is
             ' always 10 characters: 124 keeps "F000000" and gives "F000000124". At most nine
