@@ -71,11 +71,10 @@ Partial Public Class Form1
         dthe.Rows.Clear()
         dthe.Columns.Clear()
 
-        Dim SQL As String = ""
         ' A blank Scrap_Code joins to the code-table row whose Id is blank, for any machine. Other
         ' codes need both machine and code to match. Rows whose Scrap_Code contains a comma are
         ' excluded.
-        SQL =
+        Dim SQL As String =
 "Select SLS_OBJECTIFICATION.Id, SLS_OBJECTIFICATION.QR_Code, SLS_OBJECTIFICATION.ID_Machine, SLS_OBJECTIFICATION.Cod_Mod, 
                                 SLS_OBJECTIFICATION.Date_Time, SLS_OBJECTIFICATION.Pallet, SLS_OBJECTIFICATION.Scrap_Code, SLS_OBJECTIFICATION_SCRAP_CODE.Description
                                 From SLS_OBJECTIFICATION INNER Join
@@ -131,10 +130,9 @@ Partial Public Class Form1
         dtil.Rows.Clear()
         dtil.Columns.Clear()
 
-        Dim SQL As String = ""
         ' Column positions differ from ReadBanchiElio (no Pallet column), so the renames below use
         ' their own indices.
-        SQL =
+        Dim SQL As String =
 "Select SLS_OBJECTIFICATION.Id, SLS_OBJECTIFICATION.QR_Code, LEFT(SLS_OBJECTIFICATION.ID_Machine,3), SLS_OBJECTIFICATION.Cod_Mod, 
                                 SLS_OBJECTIFICATION.Date_Time, SLS_OBJECTIFICATION.Scrap_Code, SLS_OBJECTIFICATION_SCRAP_CODE.Description
                                 From SLS_OBJECTIFICATION INNER Join
@@ -188,10 +186,9 @@ Partial Public Class Form1
         dtrh.Rows.Clear()
         dtrh.Columns.Clear()
 
-        Dim SQL As String = ""
         ' A strict inner join: a record whose machine and scrap code pair has no row in the code
         ' table is not listed.
-        SQL =
+        Dim SQL As String =
               "SELECT        SLS_OBJECTIFICATION.Id, SLS_OBJECTIFICATION.QR_Code, SLS_OBJECTIFICATION.ID_Machine, SLS_OBJECTIFICATION.Cod_Mod, 
                                                          SLS_OBJECTIFICATION.Date_Time, SLS_OBJECTIFICATION.Value_1, SLS_OBJECTIFICATION.Scrap_Code, SLS_OBJECTIFICATION_SCRAP_CODE.Description                        
                                 FROM          SLS_OBJECTIFICATION INNER JOIN
@@ -248,8 +245,7 @@ Partial Public Class Form1
         dtri.Rows.Clear()
         dtri.Columns.Clear()
 
-        Dim SQL As String = ""
-        SQL =
+        Dim SQL As String =
               "SELECT        SLS_OBJECTIFICATION.Id, SLS_OBJECTIFICATION.QR_Code, SLS_OBJECTIFICATION.ID_Machine, SLS_OBJECTIFICATION.Cod_Mod, 
                                                          SLS_OBJECTIFICATION.Date_Time, SLS_OBJECTIFICATION.Value_1, SLS_OBJECTIFICATION.Scrap_Code, SLS_OBJECTIFICATION_SCRAP_CODE.Description                        
                                 FROM          SLS_OBJECTIFICATION INNER JOIN
@@ -305,8 +301,7 @@ Partial Public Class Form1
         dtrf.Rows.Clear()
         dtrf.Columns.Clear()
 
-        Dim SQL As String = ""
-        SQL =
+        Dim SQL As String =
               "SELECT        SLS_OBJECTIFICATION.Id, SLS_OBJECTIFICATION.QR_Code, SLS_OBJECTIFICATION.ID_Machine, SLS_OBJECTIFICATION.Cod_Mod, 
                                                          SLS_OBJECTIFICATION.Date_Time, SLS_OBJECTIFICATION.Value_1, SLS_OBJECTIFICATION.Scrap_Code, SLS_OBJECTIFICATION_SCRAP_CODE.Description                        
                                 FROM          SLS_OBJECTIFICATION INNER JOIN
@@ -391,12 +386,11 @@ Partial Public Class Form1
         ChartActShift.Series("KO").Points.Clear()
         contfixed = 0
         contscrap = 0
-        Dim SQL As String = ""
         ' The grouping below is a control break. It needs rows ordered by Cod_Mod so that each
         ' model's records are contiguous and each model gets exactly one chart point. SELECT *
         ' means the reader indices 3 (model) and 6 (scrap code) depend on the table's column
         ' order.
-        SQL = "SELECT * FROM SOLVOZO.DBO.SLS_OBJECTIFICATION
+        Dim SQL As String = "SELECT * FROM SOLVOZO.DBO.SLS_OBJECTIFICATION
                     WHERE ID_Machine LIKE '%RS12REWORKFIX%' AND Date_Time >= @start AND Date_Time <= @end
                     ORDER BY Cod_Mod asc"
         Using cmd As New SqlClient.SqlCommand(SQL, ConnDB)
@@ -404,11 +398,9 @@ Partial Public Class Form1
             cmd.Parameters.AddWithValue("@end", ParDataEnd)
             ConnDB.Open()
             Try
-                Dim reader As SqlDataReader
-                reader = cmd.ExecuteReader()
+                Dim reader As SqlDataReader = cmd.ExecuteReader()
 
                 Dim oldcod As Integer
-                Dim contcod As Integer
                 Dim contfixedcod As Integer
                 Dim contscrapcod As Integer
 
@@ -417,7 +409,6 @@ Partial Public Class Form1
                 ' below starts from the second row.
                 If reader.HasRows And reader.Read Then
                     oldcod = reader.GetInt32(3)
-                    contcod = 1
                     ' Scrap codes 1–20 count as fixed and 21 and up as scrapped, matching the FIX and
                     ' SCRAP button numbering. CInt throws if the column is not numeric text. GetString
                     ' requires the column to be a string type.
@@ -431,8 +422,6 @@ Partial Public Class Form1
                         ' Same model as the previous row, so keep accumulating. A new model flushes
                         ' the finished group first, then starts a new one from this row.
                         If reader.GetInt32(3) = oldcod Then
-                            oldcod = reader.GetInt32(3)
-                            contcod += 1
                             If CInt(reader.GetString(6)) > 20 Then
                                 contscrapcod += 1
                             Else
@@ -458,7 +447,6 @@ Partial Public Class Form1
                             contscrap += contscrapcod
                             contfixed += contfixedcod
                             oldcod = reader.GetInt32(3)
-                            contcod = 1
                             contscrapcod = 0
                             contfixedcod = 0
 

@@ -232,7 +232,6 @@ Partial Public Class Form1
                     ' meet an already open connection.
                     ConnDB.Close()
                     UpdateGraph()
-                    TextBoxCAdj.Text = ""
                     ' This replaces the previous summary; the lines below append to it.
                     TextBoxCAdj.Text = "Ultimo Inserimento: " & Now & vbNewLine
                     TextBoxCAdj.Text = TextBoxCAdj.Text & "Codice QR: " & varqrcode & "     Mod.: " & TextBoxMod.Text & vbNewLine
